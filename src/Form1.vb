@@ -1,0 +1,77 @@
+Imports system.Data.SqlClient
+Public Class Form1
+    Dim pbbolReadOnly As Boolean = False
+    Dim myDA As New SqlDataAdapter
+    Dim myDS As New DataSet
+    Dim myDR As DataRow
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    Public Shared Sub Main()
+        Application.Run(New Form1)
+    End Sub
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' MyFormStandard sets the read-only flag that MyDisableEnable copies to the text boxes, so
+        ' this order matters.
+        MyFormStandard()
+        MyDisableEnable()
+        MySetLength()
+
+        myDA.Fill(myDS, "Bank")
+        MessageBox.Show(myDS.Tables.Count)
+        For Each myDR In myDS.Tables("Bank").Rows
+        Next
+        ' After the loop myDR is the last row, or Nothing on an empty table; Rows(1) is the second
+        ' row and throws with fewer than two.
+        myDR = myDR.Table.Rows(1)
+        cbSelect.DataSource = myDS
+        ' A NULL column cannot convert to String here and throws.
+        txtBankName_a.Text = Trim(myDR("bankname_a"))
+        txtBankName_e.Text = Trim(myDR("bankname_e"))
+
+    End Sub
+
+    Private Sub MyFormStandard()
+        StartPosition = FormStartPosition.CenterParent
+        cbSelect.Focus()
+        pbbolReadOnly = True
+        btnAdd.Enabled = pbbolReadOnly
+
+    End Sub
+    Private Sub MyDisableEnable()
+        txtBankName_e.ReadOnly = pbbolReadOnly
+        txtBankName_a.ReadOnly = pbbolReadOnly
+    End Sub
+    Private Sub MySetLength()
+        cbSelect.MaxLength = 30
+        txtBankName_e.MaxLength = 30
+        txtBankName_a.MaxLength = 30
+        cbSelect.MaxLength = 30
+    End Sub
+
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        If pbbolReadOnly = False Then
+            MsgBox("test")
+            myDR.BeginEdit()
+            MsgBox(txtBankName_e.Text)
+            myDR("bankname_e") = txtBankName_e.Text
+            myDR.EndEdit()
+
+
+            myDR.AcceptChanges()
+            myDA.Update(myDS, "bank")
+
+            MsgBox(myDR("bankname_e"))
+        End If
+
+        ' Every save ends back in read-only mode.
+        MyFormStandard()
+        MyDisableEnable()
+
+    End Sub
+
+
+End Class
