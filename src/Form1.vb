@@ -1,7 +1,7 @@
 Imports system.Data.SqlClient
 Public Class Form1
     Dim pbbolReadOnly As Boolean = False
-    Dim myDA As New SqlDataAdapter
+    Dim myDA As New SqlDataAdapter("SELECT * FROM Bank", ConfigurationManager.ConnectionStrings("quatezo").ConnectionString)
     Dim myDS As New DataSet
     Dim myDR As DataRow
 
@@ -24,13 +24,12 @@ Public Class Form1
         MessageBox.Show(myDS.Tables.Count)
         For Each myDR In myDS.Tables("Bank").Rows
         Next
-        ' After the loop myDR is the last row, or Nothing on an empty table; Rows(1) is the second
-        ' row and throws with fewer than two.
-        myDR = myDR.Table.Rows(1)
+        ' After the loop myDR is the last row, or Nothing on an empty table; the form shows the first.
+        myDR = myDR.Table.Rows(0)
         cbSelect.DataSource = myDS
-        ' A NULL column cannot convert to String here and throws.
-        txtBankName_a.Text = Trim(myDR("bankname_a"))
-        txtBankName_e.Text = Trim(myDR("bankname_e"))
+        ' A NULL name shows as empty.
+        txtBankName_a.Text = Trim(myDR("bankname_a").ToString())
+        txtBankName_e.Text = Trim(myDR("bankname_e").ToString())
 
     End Sub
 

@@ -1,0 +1,62 @@
+' Form1's jobs, through Form1 as Main creates it, against the SQL Server stand-in that .ci/run starts.
+Public Class Form1Tests
+    ReadOnly connection As String = ConfigurationManager.ConnectionStrings("quatezo").ConnectionString
+
+    ' Runs a step of Form1's, closing each message box that it opens.
+    Private Shared Sub Answering(action As Action)
+        Using t As New Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "MessageBoxForm").ToArray()
+                                       box.Close()
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+    End Sub
+
+    Private Shared Function Shown() As Form1
+        Dim form As New Form1
+        Answering(AddressOf form.Show)
+        Return form
+    End Function
+
+    Private Function Banks() As DataTable
+        Dim table As New DataTable
+        Call New SqlDataAdapter("SELECT * FROM Bank", connection).Fill(table)
+        Return table
+    End Function
+
+    Private Sub SetName(column As String, id As Object, name As Object)
+        Using db As New SqlConnection(connection), cmd As New SqlCommand("UPDATE Bank SET " & column & " = @name WHERE bankid = @id", db)
+            cmd.Parameters.Add("@name", SqlDbType.NVarChar, 30).Value = name
+            cmd.Parameters.Add("@id", SqlDbType.Int).Value = id
+            db.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Fact>
+    Sub StartShowsTheFirstBankReadOnly()
+        Dim form = Shown(), bank = Banks().Rows(0)
+        Assert.Equal(bank("bankname_e"), form.Controls("txtBankName_e").Text)
+        Assert.Equal(bank("bankname_a"), form.Controls("txtBankName_a").Text)
+        Assert.True(CType(form.Controls("txtBankName_e"), TextBox).ReadOnly AndAlso CType(form.Controls("txtBankName_a"), TextBox).ReadOnly)
+        Assert.True(form.Controls("btnAdd").Enabled)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Sub NullNameShowsEmpty()
+        Dim bank = Banks().Rows(0)
+        SetName("bankname_a", bank("bankid"), DBNull.Value)
+        Try
+            Dim form = Shown()
+            Assert.Equal("", form.Controls("txtBankName_a").Text)
+            Assert.Equal(bank("bankname_e"), form.Controls("txtBankName_e").Text)
+            form.Close()
+        Finally
+            SetName("bankname_a", bank("bankid"), bank("bankname_a"))
+        End Try
+    End Sub
+End Class
