@@ -78,7 +78,6 @@ Partial Class Form1
         'cbSelect
         '
         Me.cbSelect.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(178, Byte))
-        Me.cbSelect.ItemHeight = 13
         Me.cbSelect.Location = New System.Drawing.Point(136, 8)
         Me.cbSelect.Name = "cbSelect"
         Me.cbSelect.RightToLeft = System.Windows.Forms.RightToLeft.No

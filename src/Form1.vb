@@ -8,6 +8,9 @@ Public Class Form1
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        myDA.UpdateCommand = New SqlCommand("UPDATE Bank SET bankname_e = @bankname_e WHERE bankid = @bankid", myDA.SelectCommand.Connection)
+        myDA.UpdateCommand.Parameters.Add("@bankname_e", SqlDbType.NVarChar, 30, "bankname_e")
+        myDA.UpdateCommand.Parameters.Add("@bankid", SqlDbType.Int, 0, "bankid")
     End Sub
 
     Public Shared Sub Main()
@@ -26,11 +29,28 @@ Public Class Form1
         Next
         ' After the loop myDR is the last row, or Nothing on an empty table; the form shows the first.
         myDR = myDR.Table.Rows(0)
-        cbSelect.DataSource = myDS
+        cbSelect.DisplayMember = "bankname_e"
+        cbSelect.DataSource = myDS.Tables("Bank")
         ' A NULL name shows as empty.
         txtBankName_a.Text = Trim(myDR("bankname_a").ToString())
         txtBankName_e.Text = Trim(myDR("bankname_e").ToString())
 
+    End Sub
+
+    Private Sub cbSelect_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbSelect.SelectedIndexChanged
+        myDR = myDS.Tables("Bank").Rows(cbSelect.SelectedIndex)
+        txtBankName_a.Text = Trim(myDR("bankname_a").ToString())
+        txtBankName_e.Text = Trim(myDR("bankname_e").ToString())
+    End Sub
+
+    Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+        pbbolReadOnly = False
+        MyDisableEnable()
+        btnAdd.Enabled = pbbolReadOnly
+    End Sub
+
+    Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
+        Close()
     End Sub
 
     Private Sub MyFormStandard()
@@ -60,7 +80,6 @@ Public Class Form1
             myDR.EndEdit()
 
 
-            myDR.AcceptChanges()
             myDA.Update(myDS, "bank")
 
             MsgBox(myDR("bankname_e"))

@@ -21,10 +21,18 @@ Public Class Form1Tests
         Return form
     End Function
 
+    Private Shared Sub Click(form As Form, button As String)
+        Answering(AddressOf CType(form.Controls(button), Button).PerformClick)
+    End Sub
+
     Private Function Banks() As DataTable
         Dim table As New DataTable
         Call New SqlDataAdapter("SELECT * FROM Bank", connection).Fill(table)
         Return table
+    End Function
+
+    Private Function EnglishNames() As String()
+        Return Banks().Rows.Cast(Of DataRow)().Select(Function(row) row("bankname_e").ToString()).ToArray()
     End Function
 
     Private Sub SetName(column As String, id As Object, name As Object)
@@ -58,5 +66,57 @@ Public Class Form1Tests
         Finally
             SetName("bankname_a", bank("bankid"), bank("bankname_a"))
         End Try
+    End Sub
+
+    <Fact>
+    Sub SelectShowsTheChosenBank()
+        Dim form = Shown(), bank = Banks().Rows(1), list = CType(form.Controls("cbSelect"), ComboBox)
+        list.SelectedIndex = 1
+        Assert.Equal(bank("bankname_e"), list.Text)
+        Assert.Equal(bank("bankname_e"), form.Controls("txtBankName_e").Text)
+        Assert.Equal(bank("bankname_a"), form.Controls("txtBankName_a").Text)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Sub AddTurnsEditModeOn()
+        Dim form = Shown()
+        Click(form, "btnAdd")
+        Assert.False(CType(form.Controls("txtBankName_e"), TextBox).ReadOnly OrElse CType(form.Controls("txtBankName_a"), TextBox).ReadOnly)
+        Assert.False(form.Controls("btnAdd").Enabled)
+        form.Close()
+    End Sub
+
+    <Fact>
+    Sub SaveWritesTheEnglishNameOfTheChosenBankOnly()
+        Dim bank = Banks().Rows(1), expected = EnglishNames(), form = Shown()
+        expected(1) = "Saved Bank"
+        Try
+            CType(form.Controls("cbSelect"), ComboBox).SelectedIndex = 1
+            Click(form, "btnAdd")
+            form.Controls("txtBankName_e").Text = "Saved Bank"
+            Click(form, "btnSave")
+            Assert.Equal(expected, EnglishNames())
+            Assert.True(CType(form.Controls("txtBankName_e"), TextBox).ReadOnly AndAlso form.Controls("btnAdd").Enabled)
+            form.Close()
+        Finally
+            SetName("bankname_e", bank("bankid"), bank("bankname_e"))
+        End Try
+    End Sub
+
+    <Fact>
+    Sub SaveInReadOnlyModeWritesNothing()
+        Dim expected = EnglishNames(), form = Shown()
+        form.Controls("txtBankName_e").Text = "Not Saved"
+        Click(form, "btnSave")
+        Assert.Equal(expected, EnglishNames())
+        form.Close()
+    End Sub
+
+    <Fact>
+    Sub ExitClosesTheForm()
+        Dim form = Shown()
+        Click(form, "btnExit")
+        Assert.True(form.IsDisposed)
     End Sub
 End Class
