@@ -44,13 +44,23 @@ Public Class Form1Tests
         End Using
     End Sub
 
-    <Fact>
-    Sub StartShowsTheFirstBankReadOnly()
-        Dim form = Shown(), bank = Banks().Rows(0)
+    Private Shared Sub AssertShows(form As Form, bank As DataRow)
         Assert.Equal(bank("bankname_e"), form.Controls("txtBankName_e").Text)
         Assert.Equal(bank("bankname_a"), form.Controls("txtBankName_a").Text)
-        Assert.True(CType(form.Controls("txtBankName_e"), TextBox).ReadOnly AndAlso CType(form.Controls("txtBankName_a"), TextBox).ReadOnly)
-        Assert.True(form.Controls("btnAdd").Enabled)
+    End Sub
+
+    ' Read-only mode: both name boxes read-only and Add enabled; edit mode is the opposite.
+    Private Shared Sub AssertReadOnly(form As Form, expected As Boolean)
+        Assert.Equal(expected, CType(form.Controls("txtBankName_e"), TextBox).ReadOnly)
+        Assert.Equal(expected, CType(form.Controls("txtBankName_a"), TextBox).ReadOnly)
+        Assert.Equal(expected, form.Controls("btnAdd").Enabled)
+    End Sub
+
+    <Fact>
+    Sub StartShowsTheFirstBankReadOnly()
+        Dim form = Shown()
+        AssertShows(form, Banks().Rows(0))
+        AssertReadOnly(form, True)
         form.Close()
     End Sub
 
@@ -73,8 +83,7 @@ Public Class Form1Tests
         Dim form = Shown(), bank = Banks().Rows(1), list = CType(form.Controls("cbSelect"), ComboBox)
         list.SelectedIndex = 1
         Assert.Equal(bank("bankname_e"), list.Text)
-        Assert.Equal(bank("bankname_e"), form.Controls("txtBankName_e").Text)
-        Assert.Equal(bank("bankname_a"), form.Controls("txtBankName_a").Text)
+        AssertShows(form, bank)
         form.Close()
     End Sub
 
@@ -82,8 +91,7 @@ Public Class Form1Tests
     Sub AddTurnsEditModeOn()
         Dim form = Shown()
         Click(form, "btnAdd")
-        Assert.False(CType(form.Controls("txtBankName_e"), TextBox).ReadOnly OrElse CType(form.Controls("txtBankName_a"), TextBox).ReadOnly)
-        Assert.False(form.Controls("btnAdd").Enabled)
+        AssertReadOnly(form, False)
         form.Close()
     End Sub
 
@@ -97,7 +105,7 @@ Public Class Form1Tests
             form.Controls("txtBankName_e").Text = "Saved Bank"
             Click(form, "btnSave")
             Assert.Equal(expected, EnglishNames())
-            Assert.True(CType(form.Controls("txtBankName_e"), TextBox).ReadOnly AndAlso form.Controls("btnAdd").Enabled)
+            AssertReadOnly(form, True)
             form.Close()
         Finally
             SetName("bankname_e", bank("bankid"), bank("bankname_e"))
