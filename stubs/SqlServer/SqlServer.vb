@@ -6,8 +6,9 @@ Module SqlServer
     Dim database As String
 
     Sub Main(args As String())
-        database = "Data Source=" & If(args.Length > 1, args(1), "Bank.db")
-        If Not File.Exists(database.Substring(12)) Then
+        Dim fileName = If(args.Length > 1, args(1), "Bank.db")
+        database = "Data Source=" & fileName
+        If Not File.Exists(fileName) Then
             Using db As New SqliteConnection(database)
                 db.Open()
                 Call New SqliteCommand(File.ReadAllText(AppDomain.CurrentDomain.BaseDirectory & "Bank.sql"), db).ExecuteNonQuery()
