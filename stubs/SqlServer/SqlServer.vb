@@ -41,7 +41,7 @@ Module SqlServer
                     Select Case header(0)
                         Case &H12 ' PRELOGIN: version 11.0, encryption not supported
                             w.Write(New Byte() {0, 0, 11, 0, 6, 1, 0, 17, 0, 1, &HFF, 11, 0, 0, 0, 0, 0, 2})
-                        Case &H10 ' LOGIN7, any login: collation Latin1_General (code page 1252), LOGINACK for TDS 7.4
+                        Case &H10 ' LOGIN7, any login: collation SQL_Latin1_General_CP1_CI_AS, LOGINACK for TDS 7.4
                             w.Write(New Byte() {&HE3, 8, 0, 7, 5, 9, 4, &HD0, 0, &H34, 0, &HAD, 10, 0, 1, &H74, 0, 0, 4, 0, 11, 0, 0, 0})
                             Done(w, 0)
                         Case 1 ' SQL batch: ALL_HEADERS, then the text
