@@ -28,6 +28,7 @@ Public Class Form1
         For Each myDR In myDS.Tables("Bank").Rows
         Next
         ' After the loop myDR is the last row, or Nothing on an empty table; the form shows the first.
+        If myDR Is Nothing Then Exit Sub
         myDR = myDR.Table.Rows(0)
         cbSelect.DisplayMember = "bankname_e"
         cbSelect.DataSource = myDS.Tables("Bank")
@@ -72,7 +73,7 @@ Public Class Form1
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        If pbbolReadOnly = False Then
+        If pbbolReadOnly = False And myDR IsNot Nothing Then
             MsgBox("test")
             myDR.BeginEdit()
             MsgBox(txtBankName_e.Text)

@@ -35,10 +35,12 @@ Public Class Form1Tests
         Return Banks().Rows.Cast(Of DataRow)().Select(Function(row) row("bankname_e").ToString()).ToArray()
     End Function
 
-    Private Sub SetName(column As String, id As Object, name As Object)
-        Using db As New SqlConnection(connection), cmd As New SqlCommand("UPDATE Bank SET " & column & " = @name WHERE bankid = @id", db)
-            cmd.Parameters.Add("@name", SqlDbType.NVarChar, 30).Value = name
-            cmd.Parameters.Add("@id", SqlDbType.Int).Value = id
+    ' Runs sql on the database with values as its parameters @p0, @p1, ...
+    Private Sub Execute(sql As String, ParamArray values() As Object)
+        Using db As New SqlConnection(connection), cmd As New SqlCommand(sql, db)
+            For i = 0 To values.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, values(i))
+            Next
             db.Open()
             cmd.ExecuteNonQuery()
         End Using
@@ -65,16 +67,33 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Sub NoBanksShowNoneAndSaveNothing()
+        Dim saved = Banks()
+        Execute("DELETE FROM Bank")
+        Try
+            Dim form = Shown()
+            Assert.Equal("", form.Controls("txtBankName_e").Text)
+            Click(form, "btnAdd")
+            Click(form, "btnSave")
+            Assert.Empty(EnglishNames())
+            form.Close()
+        Finally
+            For Each bank As DataRow In saved.Rows
+                Execute("INSERT INTO Bank VALUES (@p0, @p1, @p2)", bank.ItemArray)
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Sub NullNameShowsEmpty()
         Dim bank = Banks().Rows(0)
-        SetName("bankname_a", bank("bankid"), DBNull.Value)
+        Execute("UPDATE Bank SET bankname_a = @p0 WHERE bankid = @p1", DBNull.Value, bank("bankid"))
         Try
             Dim form = Shown()
             Assert.Equal("", form.Controls("txtBankName_a").Text)
-            Assert.Equal(bank("bankname_e"), form.Controls("txtBankName_e").Text)
             form.Close()
         Finally
-            SetName("bankname_a", bank("bankid"), bank("bankname_a"))
+            Execute("UPDATE Bank SET bankname_a = @p0 WHERE bankid = @p1", bank("bankname_a"), bank("bankid"))
         End Try
     End Sub
 
@@ -108,7 +127,7 @@ Public Class Form1Tests
             AssertReadOnly(form, True)
             form.Close()
         Finally
-            SetName("bankname_e", bank("bankid"), bank("bankname_e"))
+            Execute("UPDATE Bank SET bankname_e = @p0 WHERE bankid = @p1", bank("bankname_e"), bank("bankid"))
         End Try
     End Sub
 

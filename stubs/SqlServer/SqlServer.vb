@@ -57,9 +57,9 @@ Module SqlServer
                                     m.ReadBytes(7)
                                     Dim length = m.ReadUInt16()
                                     If length < &HFFFF Then value = Encoding.Unicode.GetString(m.ReadBytes(length))
-                                Else ' INTN: size, length, value
-                                    m.ReadByte()
-                                    If m.ReadByte() = 4 Then value = m.ReadInt32()
+                                Else ' INTN: size (4 or 8), length, value
+                                    Dim size = m.ReadByte()
+                                    If m.ReadByte() > 0 Then value = If(size = 4, m.ReadInt32(), m.ReadInt64())
                                 End If
                                 If cmd Is Nothing Then
                                     cmd = New SqliteCommand(value, db)
