@@ -1,4 +1,4 @@
-Imports system.Data.SqlClient
+Imports System.Data.SqlClient
 Public Class Form1
     Dim pbbolReadOnly As Boolean = False
     Dim myDA As New SqlDataAdapter("SELECT * FROM Bank", ConfigurationManager.ConnectionStrings("quatezo").ConnectionString)
